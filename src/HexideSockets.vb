@@ -2,7 +2,7 @@ Imports System.Net.Sockets
 Imports System.Threading
 ''' <summary>
 ''' Collection of custom classes to handle TCP connections that carry strings with
-''' chracters 00-FF, one character per byte (see HexideStrings).
+''' characters 00-FF, one character per byte (see HexideStrings).
 ''' </summary>
 Namespace HexideSockets
 
