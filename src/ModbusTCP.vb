@@ -64,6 +64,7 @@ Module ModbusTCP
 
 
     Private Sub handleClientDisconnected()
+        TCP_On = 0
         clientLogMessage("Modbus TCP/IP Disconnected")
     End Sub
 

@@ -21,7 +21,7 @@ Module Module2
     Public CoilStatus(MAXSTATUS) As Byte          'Coil status
     Public InputStatus(MAXSTATUS) As Integer    ' Discrete input status
     Public InputRegs(MAXSTATUS) As Short        ' Input registers
-    Public HoldRegs(MAXSTATUS) As Short         'Holding registers
+    Public HoldRegs(MAXSTATUS) As Integer       'Holding registers
     ''' <summary>
     ''' The Rx values record what the last request asked for; StoreReadings uses them to accept or
     ''' drop a reply.
@@ -983,7 +983,7 @@ On Error Resume Next
                         ' during this call.
                         OldReadComPort_Modbus = 1
                     Else
-                        Call StoreReadings_Modbus()
+                        ' A frame whose CRC does not check is dropped.
                     End If
                     stage = 0
                     k = 0

@@ -7,6 +7,11 @@ Option Explicit On
 Friend Class frmMain
     Inherits System.Windows.Forms.Form
     ''' <summary>
+    ''' The slave address in txtAddr, kept by the UI thread for SerialPort1_DataReceived, which runs
+    ''' on the serial port's worker thread and so does not read the box itself.
+    ''' </summary>
+    Private slaveAddr As Byte
+    ''' <summary>
     ''' The bulk write sends one byte per coil, 0 or 1, starting at coil 0. The single-relay buttons
     ''' pass coil numbers 1 to 8.
     ''' </summary>
@@ -186,9 +191,8 @@ Friend Class frmMain
                     End If
                     bit = bit * 2
                 Next i
-                ' After the bit loop Shape1_1 is recoloured again. It is lime only when all eight
-                ' bits are set (255), otherwise red, whatever bit 0 set.
-                If bstate = 255 Then
+                ' After the bit loop Shape1_1 is recoloured again, from bit 0 as in the loop.
+                If (bstate And 1) = 1 Then
                     Shape1_1.BackColor = System.Drawing.Color.Lime
                 Else
                     Shape1_1.BackColor = System.Drawing.Color.Red
@@ -386,6 +390,7 @@ Friend Class frmMain
         If Val(txtAddr.Text) > 99 Then
             txtAddr.Text = "99"
         End If
+        slaveAddr = Val(txtAddr.Text)
     End Sub
     Private Sub txtPort_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtPort.TextChanged
         ' Empty or non-numeric text evaluates to 0 and is replaced at once with "1", so the box
@@ -436,8 +441,8 @@ Friend Class frmMain
 
         Dim slaveid As Byte
 
-        ' convert text to slave address
-        slaveid = Val(txtAddr.Text)
+        ' the slave address, as txtAddr_TextChanged last took it from the box
+        slaveid = slaveAddr
 
         If SerialPort1.IsOpen Then
 
@@ -520,7 +525,7 @@ Friend Class frmMain
                         StoreReadings_Modbus()
                         i = 1
                     Else
-                        StoreReadings_Modbus()
+                        ' A frame whose CRC does not check is dropped.
                     End If
                     ' reset response bytecount and clear errors/passback to poll thread
                     InCount = 0

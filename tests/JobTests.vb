@@ -95,6 +95,7 @@ Public Class JobTests
     <Fact>
     Public Sub OpenAndCloseASocket()
         P.WithSocket(Sub() Assert.Equal(-1, TCP_On))
+        Assert.Equal(0, TCP_On)
     End Sub
 
     <Fact>

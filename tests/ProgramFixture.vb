@@ -137,6 +137,17 @@ Public Class ProgramFixture
     End Sub
 
     ''' <summary>
+    ''' Sends frame to the program from the board's end of the line, as if the board had sent it,
+    ''' and raises DataReceived for it.
+    ''' </summary>
+    Public Sub Reply(ByVal ParamArray frame() As Byte)
+        Using line As New FileStream("board-line", FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+            line.Write(frame, 0, frame.Length)
+        End Using
+        Answer()
+    End Sub
+
+    ''' <summary>
     ''' Opens COM4 with the Open button, runs action, and closes it with the Close button.
     ''' </summary>
     Public Sub WithPort(ByVal action As Action)

@@ -35,6 +35,21 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub TheRtuReaderStoresOnlyRepliesWhoseCrcChecksAndEachRegisterWhole()
+        P.WithPort(Sub()
+                       P.Ui(Sub() ReadHoldRegs_Modbus(1, 0, 1))
+                       P.Answer()
+                       Assert.Equal(0, HoldRegs(1))
+                       ' Register value 7 with its CRC's last byte changed, as by line noise.
+                       P.Reply(&H1, &H3, &H2, &H0, &H7, &HF9, &H87)
+                       Assert.Equal(0, HoldRegs(1))
+                       ' Register value 40000, above the range of a signed 16-bit number, with its CRC.
+                       P.Reply(&H1, &H3, &H2, &H9C, &H40, &HD0, &HB4)
+                       Assert.Equal(40000, HoldRegs(1))
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AComPortWithNoPortBehindItGivesAnErrorBox()
         P.Ui(Sub() F.txtPort.Text = "9")
         Assert.Equal("Error Opening COM9", P.CloseBox(Sub() F.Button1.PerformClick()))
