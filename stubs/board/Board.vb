@@ -97,6 +97,9 @@ Module Board
     ''' </summary>
     Private Sub ServeClient(ByVal client As TcpClient)
         Using client
+            ' Each reply goes out at once, not held back until the last one is acknowledged:
+            ' requests sent faster than that would otherwise each get the reply to the one before.
+            client.NoDelay = True
             Dim stream As NetworkStream = client.GetStream()
             Do
                 Dim header() As Byte = ReadExactly(stream, 7)
