@@ -25,31 +25,31 @@ Friend Class frmMain
         reg(5) = 0
         reg(6) = 0
         reg(7) = 0
-        WriteCoils_Modbus(CByte(Val((txtAddr.Text))), 0, 8, reg)
+        WriteCoils_Modbus(CByte(Val(txtAddr.Text)), 0, 8, reg)
     End Sub
     Private Sub btn1OFF_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn1OFF.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 1, 0)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 1, 0)
     End Sub
     Private Sub btn2OFF_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn2OFF.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 2, 0)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 2, 0)
     End Sub
     Private Sub btn3OFF_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn3OFF.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 3, 0)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 3, 0)
     End Sub
     Private Sub btn4OFF_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn4OFF.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 4, 0)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 4, 0)
     End Sub
     Private Sub btn5OFF_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn5OFF.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 5, 0)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 5, 0)
     End Sub
     Private Sub btn6OFF_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn6OFF.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 6, 0)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 6, 0)
     End Sub
     Private Sub btn7OFF_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn7OFF.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 7, 0)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 7, 0)
     End Sub
     Private Sub btn8OFF_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn8OFF.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 8, 0)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 8, 0)
     End Sub
     Private Sub btnAllON_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnAllON.Click
         Dim reg(7) As Byte
@@ -61,31 +61,31 @@ Friend Class frmMain
         reg(5) = 1
         reg(6) = 1
         reg(7) = 1
-        WriteCoils_Modbus(CByte(Val((txtAddr.Text))), 0, 8, reg)
+        WriteCoils_Modbus(CByte(Val(txtAddr.Text)), 0, 8, reg)
     End Sub
     Private Sub btn1ON_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn1ON.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 1, 1)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 1, 1)
     End Sub
     Private Sub btn2ON_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn2ON.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 2, 1)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 2, 1)
     End Sub
     Private Sub btn3ON_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn3ON.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 3, 1)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 3, 1)
     End Sub
     Private Sub btn4ON_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn4ON.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 4, 1)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 4, 1)
     End Sub
     Private Sub btn5ON_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn5ON.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 5, 1)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 5, 1)
     End Sub
     Private Sub btn6ON_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn6ON.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 6, 1)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 6, 1)
     End Sub
     Private Sub btn7ON_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn7ON.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 7, 1)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 7, 1)
     End Sub
     Private Sub btn8ON_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn8ON.Click
-        WriteCoil_Modbus(CShort(Val((txtAddr.Text))), 8, 1)
+        WriteCoil_Modbus(CShort(Val(txtAddr.Text)), 8, 1)
     End Sub
     Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         txNext = True
@@ -264,7 +264,7 @@ Friend Class frmMain
         ' values on screen.
         If chkPoll.CheckState = 1 Then
             If stage = 0 Then
-                ReadCoils_Modbus(CByte(Val((txtAddr.Text))), 0, 8)
+                ReadCoils_Modbus(CByte(Val(txtAddr.Text)), 0, 8)
                 For i = 0 To 2
                     If i = 0 Then
                         ' HoldRegs 5 to 7 hold the three analog inputs, shown both as text and as
@@ -322,7 +322,7 @@ Friend Class frmMain
                 Next i
                 stage = 1
             Else
-                ReadHoldRegs_Modbus(CShort(Val((txtAddr.Text))), 0, 11)
+                ReadHoldRegs_Modbus(CShort(Val(txtAddr.Text)), 0, 11)
                 For i = 1 To 8
                     If coil_modbus(CShort(i - 1)) <> 0 Then
                         If i = 1 Then
