@@ -260,9 +260,8 @@ Friend Class frmMain
     ''' </summary>
     Private Sub pollTimer_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pollTimer.Tick
         Dim i As Short
-        ' CheckState 1 is Checked. Unticking Poll stops requests but leaves the last colours and
-        ' values on screen.
-        If chkPoll.CheckState = 1 Then
+        ' Unticking Poll stops requests but leaves the last colours and values on screen.
+        If chkPoll.CheckState = CheckState.Checked Then
             If stage = 0 Then
                 ReadCoils_Modbus(CByte(Val(txtAddr.Text)), 0, 8)
                 For i = 0 To 2
@@ -517,7 +516,7 @@ Friend Class frmMain
                 ' if last byte
                 If InCount = bytesize - 1 Then
                     'test checksum
-                    Call CRC16(1, bytesize - 2, 0)
+                    Call CRC16(1, bytesize - 2, INP)
                     ' The frame ends when InCount reaches bytesize - 1. CRCHi is compared with the
                     ' second-last byte and CRCLo with the last.
                     If CRCHi = InBuf(InCount - 1) And CRCLo = InBuf(InCount) Then
