@@ -91,10 +91,8 @@ Friend Class frmMain
         txNext = True
     End Sub
     Private Sub Label10_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label10.Click
-        Dim lngA As Integer
-        ' Show command 1 opens the page in a normal window. The return value is stored but not
-        ' checked.
-        lngA = ShellExecute(Me.Handle.ToInt32(), "Open", "http://www.vendor.example", "", "", 1)
+        ' Show command 1 opens the page in a normal window. The return value is not checked.
+        ShellExecute(Me.Handle.ToInt32(), "Open", "http://www.vendor.example", "", "", 1)
     End Sub
     ''' <summary>
     ''' Parses a space-separated reply string. The first token is dropped, the second lands in temp,
@@ -433,7 +431,6 @@ Friend Class frmMain
         Static InCount As Short
         Static fc As Short
         Static bytesize As Short
-        Dim i As Short = 0
         Dim c As String
         Dim errflag As Short
         Dim rxbyte As Byte
@@ -522,7 +519,6 @@ Friend Class frmMain
                     If CRCHi = InBuf(InCount - 1) And CRCLo = InBuf(InCount) Then
                         ' read return data and store in buffer
                         StoreReadings_Modbus()
-                        i = 1
                     Else
                         ' A frame whose CRC does not check is dropped.
                     End If
@@ -560,7 +556,7 @@ Friend Class frmMain
 
     Private Sub OpenSocket_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenSocket.Click
         ' 502 is the standard Modbus TCP port. The IP text is passed as typed.
-        OpenTCP(Me.TextBox1.Text, CStr(502))
+        OpenTCP(Me.TextBox1.Text, "502")
     End Sub
 
     Private Sub CloseSocket_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseSocket.Click
