@@ -60,7 +60,7 @@ Module Module2
     'Out to the serial port
     Sub SerialOut(ByVal iNumCh As Short)
         Dim i As Short
-        Dim Msg As String, Char1 As String
+        Dim Msg As String
 ' Any error below, including a failed port write, is ignored and nothing is reported.
 On Error Resume Next
     
@@ -71,11 +71,9 @@ On Error Resume Next
         frmMain.txtRX.ForeColor = Drawing.Color.Black
     
         Msg = ""
-        Char1 = ""
 
         ' iNumCh is the index of the last byte, not a count; 7 sends 8 bytes.
         For i = 0 To iNumCh
-            Char1 = Char1 & Chr(OutBuf(i))
             ' Single-digit hex values get a leading 0 so every byte shows as two digits.
             Msg = Msg & "[" & IIf(OutBuf(i) < 16, "0", "") & Hex(OutBuf(i)) & "]"
         Next
@@ -91,16 +89,14 @@ On Error Resume Next
     Function CRC16(ByVal ind As Short, ByVal Datalen As Short, ByVal direction As Short) As Integer
         ' Checksums bytes 0 to Datalen - 1 of InBuf or OutBuf and leaves the two result bytes in
         ' CRCHi and CRCLo.
-        Dim iByteInd As Short, uc1 As Short, uc2 As Short, I4 As Short, i5 As Short, iDataLen1 As Short
-        Dim I32 As Integer
+        Dim iByteInd As Short, uc1 As Short
         ' InitArrays sets CRCH(1) to a nonzero value, so the tables are filled only once.
         If CRCH(1) = 0 Then InitArrays()
 
         ' Both halves start at FF before the first byte.
         CRCHi = &HFF
         CRCLo = &HFF
-        iDataLen1 = Datalen - 1
-        For iByteInd = 0 To iDataLen1
+        For iByteInd = 0 To Datalen - 1
             If direction = INP Then
                 uc1 = CRCHi Xor InBuf(iByteInd)                  'INPUT DIRECTION
             Else
@@ -108,21 +104,13 @@ On Error Resume Next
             End If
             ' Masking keeps the table index within 0 to 255.
             uc1 = uc1 And &HFF
-            uc2 = CRCH(uc1)
             CRCHi = CRCLo Xor CRCH(uc1)
             CRCHi = CRCHi And &HFF
-            I4 = CRCHi
             CRCLo = CRCL(uc1)
-            i5 = CRCLo
         Next
-        i5 = CRCHi And 255
-        I4 = CRCLo And 255
 
         ' Returns CRCHi * 256 + CRCLo; for example, CRCHi 12 and CRCLo 34 in hex return 1234 hex.
-        I32 = i5
-        I32 = I32 * 256
-        I32 = I32 + I4
-        CRC16 = I32
+        CRC16 = (CRCHi And 255) * 256 + (CRCLo And 255)
     End Function
     '====================================================================================
     Sub InitArrays()
@@ -672,7 +660,7 @@ On Error Resume Next
     End Sub
     '====================================================================================
     Sub WriteHoldRegs_Modbus(ByVal Index As Short, ByVal RTUAddr As Short, ByVal StartReg As Short, ByVal NoOfRegs As Short)
-        Dim i As Short, j As Short, ch As Short, StartReg1 As Short, EndReg As Short
+        Dim i As Short, ch As Short, EndReg As Short
         RxStartReg = StartReg
         RxModFunc = 16
         RxRTUAddr = RTUAddr
@@ -691,9 +679,8 @@ On Error Resume Next
         ' Each slave address owns a block of 20 entries in HoldRegs. For example, RTUAddr 2 and
         ' StartReg 5 become 4 on the wire and map to HoldRegs(25) onward.
         StartReg = (RTUAddr - 1) * 20 + StartReg + 1         'Base Addr.=1
-        StartReg1 = StartReg
         EndReg = StartReg + NoOfRegs - 1
-        For i = StartReg1 To EndReg
+        For i = StartReg To EndReg
             OutBuf(ch) = HoldRegs(i) \ 256         'Val1
             OutBuf(ch + 1) = HoldRegs(i) Mod 256
             ch = ch + 2                         'Val2
@@ -742,7 +729,7 @@ On Error Resume Next
     End Sub
 
     Sub WriteCoils_Modbus(ByVal modbus_rtu_address As Byte, ByVal modbus_first_coil As Short, ByRef length As Short, ByRef coils() As Byte)
-        Dim ch As Byte, j As Short, i As Short, k As Short, LastCoil As Short, NumBytes As Short
+        Dim ch As Byte, j As Short, i As Short, k As Short, LastCoil As Short
 
         LastCoil = length - 1
         RxStartReg = modbus_first_coil
@@ -909,9 +896,7 @@ On Error Resume Next
         ' These Static values survive between calls, so a reply split across several reads carries
         ' on where it stopped. This stage is separate from the module-level stage.
         Static stage As Short, FuncCode As Short, Count As Short
-        Dim Msg As String, Char1 As String, bBytes() As Byte, BytesRead As Short, lngBytesRead As Short, lBytes As Byte, k As Short
-        BytesRead = 0
-        lngBytesRead = 0
+        Dim lBytes As Byte, k As Short
 
         'This is a finite state machine for reading the response
         If frmMain.SerialPort1.IsOpen Then
@@ -996,8 +981,8 @@ On Error Resume Next
     End Function
 
     Sub StoreReadings_Modbus()
-        Dim RTU As Short, fcode As Short, k As Short, i As Short, j As Short, m As Short, ByteCount As Short
-        Dim lBit As Short, BNumber As Short, RegAddr As Short, RegCount As Short, RegData As Short
+        Dim RTU As Short, fcode As Short, k As Short, i As Short, j As Short, ByteCount As Short
+        Dim lBit As Short, RegAddr As Short, RegCount As Short
 
         RTU = InBuf(0)                  'The slave address
         fcode = InBuf(1)                'The function code
