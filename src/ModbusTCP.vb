@@ -39,9 +39,7 @@ Module ModbusTCP
         If Not Client Is Nothing Then
             If Client.isConnected Then
                 Client.Disconnect()
-            Else
             End If
-        Else
         End If
     End Sub
 
@@ -51,9 +49,7 @@ Module ModbusTCP
         If Not Client Is Nothing Then
             If Client.isConnected Then
                 Client.Send(sS)
-            Else
             End If
-        Else
         End If
     End Sub
 
